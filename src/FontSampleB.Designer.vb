@@ -346,6 +346,7 @@ Partial Class FontSampleB
         'FontSampleB
         '
         Me.AcceptButton = Me.Button4
+        Me.AutoScale = False
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 18)
         Me.ClientSize = New System.Drawing.Size(688, 526)
         Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox3, Me.PictureBox3, Me.PictureBox1, Me.Label11, Me.ProgressBar1, Me.RadioButton2, Me.RadioButton1, Me.ListBox1, Me.Label8, Me.Label7, Me.TextBox2, Me.Label6, Me.Label5, Me.NumericUpDown2, Me.Button5, Me.Button3, Me.Label4, Me.NumericUpDown1, Me.Label3, Me.Label2, Me.Button4, Me.PictureBox2, Me.Label1, Me.Button2, Me.Button1, Me.TextBox1, Me.GroupBox1, Me.GroupBox2})

@@ -78,6 +78,8 @@ Public Class FontSampleB
         If s = "" Then
         Else
             NewDirectory = s
+            ' Rendering reads config0.FSB_resolution, so the options shown are saved first.
+            Call config_save()
             Try
                 'フォルダを作る()
                 System.IO.Directory.CreateDirectory(NewDirectory)
@@ -139,7 +141,6 @@ Public Class FontSampleB
             End If
 BUTTON4_END:
             ProgressBar1.Visible = False
-            Call config_save()
             _image1.Dispose()
             Me.Close()
         End If
@@ -373,8 +374,7 @@ BUTTON4_END:
             myInt = 1
         End If
         config0.FSB_NamingOfFile = myStr
-        ' Rendering reads config0.FSB_resolution, and this is the only place it is written,
-        ' after rendering, so a changed resolution option takes effect on the next run.
+        ' Rendering reads config0.FSB_resolution, which only this writes; OK calls this first.
         config0.FSB_resolution = myInt
         Select Case CStr(Me.ListBox1.SelectedItem)
             Case CStr(Me.ListBox1.Items(1))
@@ -392,16 +392,12 @@ BUTTON4_END:
         _size = New SizeF(PictureBox2.Width, PictureBox2.Height)
 
         PictureBox2.Image = New Bitmap(CInt(_size.Width), CInt(_size.Height))
-        ' PictureBox3 is hidden and about twice the preview's size; it gets a bitmap here only
-        ' when saving at high resolution.
-        If config0.FSB_resolution = 0 Then
-            PictureBox3.Image = New Bitmap(PictureBox3.Width, PictureBox3.Height)
-        End If
+        ' PictureBox3 is hidden and about twice the preview's size; its bitmap is saved when the
+        ' high resolution is chosen.
+        PictureBox3.Image = New Bitmap(PictureBox3.Width, PictureBox3.Height)
 
         _image1 = Graphics.FromImage(PictureBox2.Image)
-        If config0.FSB_resolution = 0 Then
-            _image2 = Graphics.FromImage(PictureBox3.Image)
-        End If
+        _image2 = Graphics.FromImage(PictureBox3.Image)
         Label11.Text = ""
         Call config_load()
         ' This is set last so change events raised during config_load do not draw early.
@@ -597,7 +593,7 @@ BUTTON4_END:
     Private Sub pp1s(ByRef ff As FontFamily, ByVal family As String, ByVal item As MyListViewItem, ByVal FontStyle As FontStyle)
         Dim fn2, fn3, imgtyp As String
         Dim imgFmt As System.Drawing.Imaging.ImageFormat
-        Dim savedFolder As String = NewDirectory & "\"
+        Dim savedFolder As String = NewDirectory & IO.Path.DirectorySeparatorChar
         Dim fnt, fnt2 As Font
         Dim b As SolidBrush
         Dim Count2 As Integer
@@ -637,8 +633,7 @@ BUTTON4_END:
                 _image1.Clear(_image_backcolor)
 
                 _image1.DrawString(fn2, fnt, b, New PointF(0, 0))
-                ' _image2 exists only when resolution was 0 at form load, so every use of it
-                ' is behind this same check.
+                ' _image2 is drawn only for the high resolution, the one whose bitmap is saved.
                 If config0.FSB_resolution = 0 Then
                     _image2.Clear(_image_backcolor)
                     ' fnt2 is twice the point size to fill the double-height bitmap, e.g. 20

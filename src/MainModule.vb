@@ -16,7 +16,7 @@ Module MainModule
     Public Const ListviewColumnsCount As Integer = 28
     Public FORM_ChangeEncoding As ChangeEncoding
     Public MAIN_FORM As mainform
-    Public FORM_1 As Form1
+    Public FORM_1 As mainform
     Public config0 As config
 
     ''' <summary>
@@ -205,6 +205,7 @@ Module MainModule
         ' MAIN_FORM must be set before init0, because the screen check measures the screen that
         ' this form belongs to.
         MAIN_FORM = mainform1
+        FORM_1 = mainform1
         If init0() = False Then
             Exit Sub
         End If
@@ -296,7 +297,7 @@ Module MainModule
 
         FontProperty.Clear()
 
-        Dim ass As System.Reflection.Assembly = System.Reflection.Assembly.GetEntryAssembly
+        Dim ass As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly
         Dim path As String = Application.StartupPath & "\"
         Dim s As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath)
         ThisApplicationName = path & s
@@ -447,8 +448,12 @@ Module MainModule
     ''' </summary>
     Public Sub GetAllFiles(ByVal folder As String, ByVal searchPattern As String, ByRef files As ArrayList)
         Dim fi1 As String()
-        fi1 = Directory.GetFiles(folder, searchPattern)
-        files.AddRange(fi1)
+        fi1 = Directory.GetFiles(folder)
+        ' The pattern is matched without regard to case, as on Windows, so "*.TTF" also finds
+        ' ".ttf" files where file names are case-sensitive.
+        For Each f As String In fi1
+            If LCase(Path.GetFileName(f)) Like LCase(searchPattern) Then files.Add(f)
+        Next
     End Sub
 
 

@@ -434,7 +434,7 @@ Public Class fs_A2
         Const flag_true As Boolean = True
         Dim oFormat As System.Drawing.Imaging.ImageFormat = Nothing
 
-        Dim Directory_name As String = Me.NewDirectory & "\"
+        Dim Directory_name As String = Me.NewDirectory & IO.Path.DirectorySeparatorChar
         Dim img_brush As New SolidBrush(Me._image_forecolor)
         ' The Font is created before any check and outside a Try. If it throws, the exception
         ' leaves this method, and Button1_Click reports it and stops the whole run.
@@ -1019,7 +1019,7 @@ Public Class fs_A2
 
         End Select
 
-        MainModule.config0.FSB_TypeOfFile = strResult
+        MainModule.config0.FSA_TypeOfFile = strResult
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()

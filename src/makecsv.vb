@@ -71,6 +71,7 @@ Public Class makecsv
         Else
             _encoding = 1
         End If
+        _isOutputTables = CheckBox1.Checked
 
         Me.Close()
     End Sub
