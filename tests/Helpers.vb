@@ -109,7 +109,11 @@ Friend Module Start
                                            before.Add(f)
                                            n += 1
                                            If n = answers.Length Then timer.Stop()
-                                           answers(n - 1)(f)
+                                           ' Run from the message loop, so the timer goes on ticking in a
+                                           ' dialog that this answer opens.
+                                           Dim answer As Action(Of Form) = answers(n - 1)
+                                           Dim dialog As Form = f
+                                           f.BeginInvoke(New MethodInvoker(Sub() answer(dialog)))
                                            Exit For
                                        End If
                                    Next
@@ -118,12 +122,12 @@ Friend Module Start
     End Sub
 
     ''' <summary>
-    ''' The folder browser's answer: selects the folder in its tree and presses OK.
+    ''' The folder browser's answer: the dialog behind its tree takes the folder, then OK.
     ''' </summary>
     Public Function ChooseFolder(ByVal dir As String) As Action(Of Form)
         Return Sub(f)
                    Dim tree As TreeView = CType(Find(f, Function(c) TypeOf c Is TreeView), TreeView)
-                   tree.GetType().GetProperty("SelectedPath").SetValue(tree, dir, Nothing)
+                   CType(tree.GetType().GetField("parentDialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(tree), FolderBrowserDialog).SelectedPath = dir
                    Press(f, "OK")
                End Sub
     End Function
