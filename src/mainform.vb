@@ -45,17 +45,20 @@ Public Class mainform
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Dim dlg As New makecsv
-        If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         Dim sfd As New SaveFileDialog
         sfd.Filter = "CSVファイル (*.csv)|*.csv"
-        If sfd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-        WriteCsv(sfd.FileName, dlg)
+        If dlg.ShowDialog(Me) = DialogResult.OK AndAlso sfd.ShowDialog(Me) = DialogResult.OK Then
+            WriteCsv(sfd.FileName, dlg)
+        End If
+        sfd.Dispose()
+        dlg.Dispose()
     End Sub
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         Dim dlg As New Form2
         dlg.ShowDialog(Me)
         If dlg.result = 0 Then ApplyFilter()
+        dlg.Dispose()
     End Sub
 
     Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
@@ -63,6 +66,7 @@ Public Class mainform
         dlg.folderPath = folderPath
         dlg.listview = ListView1
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     Private Sub MenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
@@ -70,6 +74,7 @@ Public Class mainform
         dlg.folderPath = folderPath
         dlg.listview = ListView1
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
@@ -79,6 +84,7 @@ Public Class mainform
         FORM_ChangeEncoding.fp = CType(FontProperty(item.FPIndex), FontPP)
         FORM_ChangeEncoding.key = StringKey(FORM_ChangeEncoding.fp)
         If FORM_ChangeEncoding.ShowDialog(Me) = DialogResult.OK Then FillCells(item)
+        FORM_ChangeEncoding.Dispose()
     End Sub
 
     ''' <summary>
