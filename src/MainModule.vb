@@ -1148,6 +1148,7 @@ ppppp:      If Not _sortorder Then r = -r : Return r
                         tmpbool = Not tmpbool
                         dt1.Rows(hti.Row)(1) = tmpbool
                         DataGridEx_CurrentCellChanged(Nothing, Nothing)
+                        Me.Invalidate()
                         Return
                     ElseIf hti.Column = 0 Then
                         ' Clicks on column 0 are ignored entirely.
