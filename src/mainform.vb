@@ -223,19 +223,19 @@ Public Class mainform
                 rows.Add(fp)
             End If
 
-            ' Strings of platforms 0 and 3 are UTF-16 big-endian; the others are read in the
-            ' system's ANSI code page.
-            If fp.Platform = 0 OrElse fp.Platform = 3 Then
-                es.standard = System.Text.Encoding.BigEndianUnicode.GetString(es.bc)
-            Else
-                es.standard = System.Text.Encoding.Default.GetString(es.bc)
-            End If
             es.s_UTF7 = System.Text.Encoding.UTF7.GetString(es.bc)
             es.s_UTF8 = System.Text.Encoding.UTF8.GetString(es.bc)
             es.s_UTFBig = System.Text.Encoding.BigEndianUnicode.GetString(es.bc)
             es.s_UTFLittle = System.Text.Encoding.Unicode.GetString(es.bc)
             es.s_ANSI = System.Text.Encoding.Default.GetString(es.bc)
             es.s_ASCII = System.Text.Encoding.ASCII.GetString(es.bc)
+            ' Strings of platforms 0 and 3 are UTF-16 big-endian; the others are read in the
+            ' system's ANSI code page.
+            If fp.Platform = 0 OrElse fp.Platform = 3 Then
+                es.standard = es.s_UTFBig
+            Else
+                es.standard = es.s_ANSI
+            End If
             es.common = es.standard
             fp.SetPropertyName(es.id4, es.common)
             strs.Add(es)
