@@ -80,6 +80,7 @@ Public Class FontSampleB
             NewDirectory = s
             ' Rendering reads config0.FSB_resolution, so the options shown are saved first.
             Call config_save()
+            Dim infile As StreamWriter = Nothing
             Try
                 'フォルダを作る()
                 System.IO.Directory.CreateDirectory(NewDirectory)
@@ -90,7 +91,6 @@ Public Class FontSampleB
                 ' only the images that were saved.
                 pp1n(folderPath)
 
-                Dim infile As StreamWriter
                 ' File.CreateText writes UTF-8, matching the charset declared in the page.
                 infile = File.CreateText(NewDirectory & "\" & strHTMLfile)
 
@@ -126,6 +126,8 @@ Public Class FontSampleB
                 MessageBox.Show("エラーコード　1010" & vbCrLf & "ＨＴＭＬファイルを作成できません。", "エラー発生1", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Refresh()
                 GoTo BUTTON4_END
+            Finally
+                If infile IsNot Nothing Then infile.Close()
             End Try
             ' Style 1 gives OK and Cancel buttons.
             myresult = MsgBox("フォルダー:" & NewDirectory & "にフォントサンプルを出力しました。" & vbCrLf & "フォントサンプルを表示しますか？", 1, "処理完了")
@@ -234,9 +236,11 @@ BUTTON4_END:
             ' The preview starts the text 20% of the point size above the top edge, e.g. 4
             ' units up at 20 pt, while saved images start at 0.
             _image1.DrawString(s, f, b, New PointF(0, -_image_fontsize * 0.2))
+            f.Dispose()
 
             PictureBox2.Refresh()
         End If
+        b.Dispose()
 
     End Sub
 
@@ -293,7 +297,7 @@ BUTTON4_END:
         If myStr <> "" Then
             myInt = Val(myStr)
             If CDec(myInt) < Me.NumericUpDown1.Minimum OrElse CDec(myInt) > Me.NumericUpDown1.Maximum Then
-                myInt = 20
+                myInt = 88
             End If
             _image_heightsize = myInt
         Else
@@ -437,7 +441,8 @@ BUTTON4_END:
         FUN_style.Clear()
 
         ProgressBar1.Minimum = 0
-        ProgressBar1.Maximum = TTFfiles.Count - 1
+        ' With no font file the bar keeps a maximum of 0, and the run reports that no font was valid.
+        ProgressBar1.Maximum = Math.Max(TTFfiles.Count - 1, 0)
         Label11.Text = "事前処理中..."
         Label11.Refresh()
         For Count1 = 0 To TTFfiles.Count - 1
@@ -681,9 +686,11 @@ BUTTON4_END:
 ' A failed draw or save jumps here, past SavedFont1.Add, so the HTML page leaves that font out and
 ' the count does not advance.
 PP1S_ERR:
-            fnt.Dispose()
             GC.Collect()
         End If
+        fnt.Dispose()
+        fnt2.Dispose()
+        b.Dispose()
 
 
     End Sub
@@ -737,6 +744,8 @@ PP1S_ERR:
         Me.PictureBox3.Height = Me.NumericUpDown1.Value * 2
         _image_heightsize = Me.NumericUpDown1.Value
         _size = New SizeF(PictureBox2.Width, PictureBox2.Height)
+        ' The bitmaps of the previous height and their Graphics are released before new ones are made.
+        If _image1 IsNot Nothing Then _image1.Dispose() : _image2.Dispose() : PictureBox2.Image.Dispose() : PictureBox3.Image.Dispose()
 
         PictureBox2.Image = New Bitmap(CInt(_size.Width), CInt(_size.Height))
         PictureBox3.Image = New Bitmap(PictureBox3.Width, PictureBox3.Height)

@@ -19,9 +19,10 @@ Public Class Form2
 #End Region
 
     ''' <summary>
-    ''' Set to 0 by OK and 1 by Cancel so the caller can tell whether the filters were saved.
+    ''' Set to 0 by OK; it stays 1 after Cancel or the close box, so the caller can tell whether
+    ''' the filters were saved.
     ''' </summary>
-    Public result As Integer
+    Public result As Integer = 1
 
     Private Sub Form2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim SortKey As String

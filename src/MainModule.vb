@@ -282,6 +282,8 @@ Module MainModule
         Dim fontName As New Font("Arial Unicode MS", 10, FontStyle.Regular, GraphicsUnit.Point)
         s = s.Trim
         If s.Length < 1 Then
+            gr.Dispose()
+            fontName.Dispose()
             Return True
         End If
         tmp = gr.MeasureString(s, fontName)
@@ -581,7 +583,8 @@ Module MainModule
         xn.AppendChild(xe)
     End Function
     ''' <summary>
-    ''' Returns True after changing the value attribute of the first add element whose key matches.
+    ''' Returns True after setting the value attribute of the first add element whose key matches,
+    ''' adding the attribute when that element has none.
     ''' Returns False when no element matches, so the caller appends one instead.
     ''' </summary>
     Private Function xml_config_save2(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String) As Boolean
@@ -599,7 +602,7 @@ Module MainModule
                 End If
             Next
             If xnk = key Then
-                xattv.Value = val
+                CType(xn, Xml.XmlElement).SetAttribute("value", val)
                 Return True
             End If
         Next
@@ -630,8 +633,8 @@ Module MainModule
 
     ''' <summary>
     ''' Expects text in the form "&lt;code page&gt;: &lt;name&gt;". It reports True when there is no
-    ''' colon after the first character, or when the code page cannot be obtained or used to decode
-    ''' a short fixed sample.
+    ''' colon after the first character, when the part before it is not a whole number, or when the
+    ''' code page cannot be obtained or used to decode a short fixed sample.
     ''' </summary>
     Public Function IsInvalidEncoding(ByVal s As String) As Boolean
         Dim r As Boolean = False
@@ -639,8 +642,7 @@ Module MainModule
         bc(0) = CByte(33) : bc(1) = CByte(56) : bc(2) = CByte(126) : bc(3) = CByte(175)
         Dim t As Int64
         Dim i2 As Integer = s.IndexOf(":"c)
-        If i2 > 0 Then
-            t = Int64.Parse(Trim(s.Substring(0, i2)))
+        If i2 > 0 AndAlso Int64.TryParse(Trim(s.Substring(0, i2)), t) Then
         Else
             r = True
             Return r

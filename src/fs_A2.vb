@@ -64,6 +64,7 @@ Public Class fs_A2
 
         Dim out_text As String = p_newdir
         Dim is_error As Boolean = False
+        Dim objWriter As System.IO.StreamWriter = Nothing
 
         Try
             '存在しないフォルダーを作成(すでに存在する場合は何もしない)
@@ -90,7 +91,7 @@ Public Class fs_A2
             Next
             ' CreateText writes UTF-8, which the charset META below declares. An existing file of
             ' this name is overwritten.
-            Dim objWriter As System.IO.StreamWriter = System.IO.File.CreateText(NewDirectory & "\" & OutputFileName)
+            objWriter = System.IO.File.CreateText(NewDirectory & "\" & OutputFileName)
             objWriter.WriteLine("<HTML>")
             objWriter.WriteLine("<HEAD>")
             objWriter.WriteLine("<META name=""GENERATOR"" content=""Example Works / World Font Collector"">")
@@ -198,6 +199,8 @@ Public Class fs_A2
             out_text = "エラーコード　1010" & ControlChars.CrLf & "ＨＴＭＬファイルを作成できません。" & ControlChars.CrLf
             MessageBox.Show(out_text, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
             is_error = True
+        Finally
+            If objWriter IsNot Nothing Then objWriter.Close()
         End Try
 
         If is_error = False Then
@@ -261,7 +264,8 @@ Public Class fs_A2
 
         'プログレスバーの設定.
         Me.ProgressBar1.Minimum = 0
-        Me.ProgressBar1.Maximum = Me.TTFfiles.Count - 1
+        ' With no font file the bar keeps a maximum of 0, and the run reports that no font was valid.
+        Me.ProgressBar1.Maximum = Math.Max(Me.TTFfiles.Count - 1, 0)
         Me.Label11.Text = "事前処理中..."
         Me.Label11.Refresh()
 
@@ -536,6 +540,7 @@ Public Class fs_A2
         End If
 
         img_font.Dispose()
+        img_brush.Dispose()
         System.GC.Collect()
     End Sub
 
@@ -586,6 +591,8 @@ Public Class fs_A2
 
         Me._image1.Clear(Me._image_backcolor)
         Me._image1.DrawString(s, img_font, img_brush, New PointF(0, 0))
+        img_font.Dispose()
+        img_brush.Dispose()
 
         Me.PictureBox2.Refresh()
     End Sub
