@@ -197,9 +197,9 @@ Module MainModule
     Public FPstring As New ArrayList
 
 
-    Public ListviewColumnIndexName1(28) As listview_struct1
-    Public ListviewColumnIndexName2(28) As String
-    Public ListviewSortOrder1(28) As Boolean
+    Public ListviewColumnIndexName1(ListviewColumnsCount) As listview_struct1
+    Public ListviewColumnIndexName2(ListviewColumnsCount) As String
+    Public ListviewSortOrder1(ListviewColumnsCount) As Boolean
     <STAThread()> Sub Main()
         Dim mainform1 As New mainform
         ' MAIN_FORM must be set before init0, because the screen check measures the screen that
@@ -1114,7 +1114,7 @@ ppppp:      If Not _sortorder Then r = -r : Return r
             ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.CurrentCellChanged
             '現在のセルをDataGridEx.ChangableColumnに強制的に移動
             Me.CurrentCell = _
-                New DataGridCell(Me.CurrentCell.RowNumber, 2)
+                New DataGridCell(Me.CurrentCell.RowNumber, ChangableColumn)
         End Sub
         ''' <summary>
         ''' Moving over a column separator is swallowed, so the resize cursor and column resizing

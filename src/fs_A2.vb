@@ -920,16 +920,16 @@ Public Class fs_A2
 
             ' These labels are checked for output by default; all others start unchecked.
             Select Case tempstr
-                Case "フォントファイル名", "ファイルサイズ"
+                Case FPPC_ファイル名, FPPC_ファイルサイズ
                     row(1) = True
 
-                Case "Family"
+                Case FPPC_Family
                     row(1) = True
 
-                Case "言語情報"
+                Case FPPC_言語情報
                     row(1) = True
 
-                Case "Version"
+                Case FPPC_Version
                     row(1) = True
 
                 Case Else
