@@ -64,10 +64,8 @@ Module MainModule
         Public Class CompareByName
             Implements IComparer
             Public Function Compare(ByVal oth0 As Object, ByVal oth1 As Object) As Integer Implements System.Collections.IComparer.Compare
-                Dim e As New MainModule.CodeAndList
-                Dim etwo As CodeAndList
-                e = CType(oth0, MainModule.CodeAndList)
-                etwo = CType(oth1, MainModule.CodeAndList)
+                Dim e As CodeAndList = CType(oth0, CodeAndList)
+                Dim etwo As CodeAndList = CType(oth1, CodeAndList)
                 If e.name < etwo.name Then
                     Return -1
                 ElseIf e.name > etwo.name Then
@@ -79,10 +77,8 @@ Module MainModule
         Public Class CompareByCode
             Implements IComparer
             Public Function Compare(ByVal oth0 As Object, ByVal oth1 As Object) As Integer Implements System.Collections.IComparer.Compare
-                Dim e As New MainModule.CodeAndList
-                Dim etwo As CodeAndList
-                e = CType(oth0, MainModule.CodeAndList)
-                etwo = CType(oth1, MainModule.CodeAndList)
+                Dim e As CodeAndList = CType(oth0, CodeAndList)
+                Dim etwo As CodeAndList = CType(oth1, CodeAndList)
                 If e.code < etwo.code Then
                     Return -1
                 ElseIf e.code > etwo.code Then
@@ -129,8 +125,7 @@ Module MainModule
         ''' Orders columns by index ascending. Other fields are ignored.
         ''' </summary>
         Public Function CompareTo(ByVal obj1 As Object) As Integer Implements IComparable.CompareTo
-            Dim otherone As New listview_struct1
-            otherone = CType(obj1, listview_struct1)
+            Dim otherone As listview_struct1 = CType(obj1, listview_struct1)
             Dim r As Integer
             If otherone.index < Me.index Then
                 r = 1
@@ -210,8 +205,7 @@ Module MainModule
             Exit Sub
         End If
         Call init1()
-        Dim configform As New config
-        config0 = configform
+        config0 = New config
         ' Settings are loaded before the column table is built and before the main window opens.
         ' They are saved only after the dialog closes, so a crash inside the window loses that
         ' session's changes.
@@ -276,20 +270,19 @@ Module MainModule
     ''' </summary>
     Public Function checkNull(ByVal s As String, ByRef pbox As PictureBox) As Boolean
         Dim r As Boolean = False
-        Dim tmp As New SizeF
-        tmp = New SizeF
+        Dim textSize As SizeF
         Dim gr As Graphics = pbox.CreateGraphics
-        Dim fontName As New Font("Arial Unicode MS", 10, FontStyle.Regular, GraphicsUnit.Point)
+        Dim measureFont As New Font("Arial Unicode MS", 10, FontStyle.Regular, GraphicsUnit.Point)
         s = s.Trim
         If s.Length < 1 Then
             gr.Dispose()
-            fontName.Dispose()
+            measureFont.Dispose()
             Return True
         End If
-        tmp = gr.MeasureString(s, fontName)
+        textSize = gr.MeasureString(s, measureFont)
         gr.Dispose()
-        fontName.Dispose()
-        If tmp.Width < 1 Then
+        measureFont.Dispose()
+        If textSize.Width < 1 Then
             r = True
         End If
         Return r
@@ -394,8 +387,6 @@ Module MainModule
         Loop
         ReDim Preserve EncodeNum(i - 1)
         sr.Close()
-        sr = Nothing
-        ass = Nothing
     End Sub
     Public Sub init_sub01()
         'カテゴリーのテーブルを作成
@@ -467,8 +458,7 @@ Module MainModule
         Next
         ' Not found yields a zeroed structure with LavelName Nothing, index 0 and dataType
         ' _integer, rather than an error.
-        Dim tmpvar2 As New listview_struct1
-        Return tmpvar2
+        Return New listview_struct1
     End Function
     ''' <summary>
     ''' Collects .ttf and then .ttc files from d and from its immediate subfolders only, because
@@ -573,7 +563,7 @@ Module MainModule
         xmlDoc.Save(ThisApplicationName & ".exe.config")
         Return
     End Sub
-    Private Function xml_config_save3(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String) As Boolean
+    Private Sub xml_config_save3(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String)
         Dim xe As Xml.XmlElement
         ' If the file has no appSettings element, xn is Nothing and the append throws.
         Dim xn As System.Xml.XmlNode = xmlnode.SelectSingleNode("//configuration/appSettings")
@@ -581,7 +571,7 @@ Module MainModule
         xe.SetAttribute("key", key)
         xe.SetAttribute("value", val)
         xn.AppendChild(xe)
-    End Function
+    End Sub
     ''' <summary>
     ''' Returns True after setting the value attribute of the first add element whose key matches,
     ''' adding the attribute when that element has none.
@@ -589,16 +579,10 @@ Module MainModule
     ''' </summary>
     Private Function xml_config_save2(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String) As Boolean
         Dim xnk As String
-        Dim xvk As String
-        Dim xattv As Xml.XmlAttribute
         For Each xn As System.Xml.XmlNode In xmlnode.SelectNodes("//configuration/appSettings/add")
             For Each r As System.Xml.XmlAttribute In xn.Attributes
                 If r.Name = "key" Then
                     xnk = r.Value
-                End If
-                If r.Name = "value" Then
-                    xvk = r.Value
-                    xattv = r
                 End If
             Next
             If xnk = key Then
@@ -628,7 +612,7 @@ Module MainModule
         ' VB evaluates the two operands left to right, so the first 16-bit word read becomes the
         ' high half. For example, bytes 00 01 00 02 give 1 * 65536 + 2 = 65538. A word that hits
         ' end of stream counts as 0 on its own, and the other word is still read.
-        Return CLng(ReadWbyte(r) * 65536 + ReadWbyte(r))
+        Return ReadWbyte(r) * 65536 + ReadWbyte(r)
     End Function
 
     ''' <summary>
@@ -639,7 +623,7 @@ Module MainModule
     Public Function IsInvalidEncoding(ByVal s As String) As Boolean
         Dim r As Boolean = False
         Dim bc(3) As Byte
-        bc(0) = CByte(33) : bc(1) = CByte(56) : bc(2) = CByte(126) : bc(3) = CByte(175)
+        bc(0) = 33 : bc(1) = 56 : bc(2) = 126 : bc(3) = 175
         Dim t As Int64
         Dim i2 As Integer = s.IndexOf(":"c)
         If i2 > 0 AndAlso Int64.TryParse(Trim(s.Substring(0, i2)), t) Then
@@ -649,7 +633,7 @@ Module MainModule
         End If
         Try
             ' Only whether this throws matters. The decoded text is discarded.
-            Dim tmp As String = System.Text.Encoding.GetEncoding(CInt(t)).GetString(bc)
+            System.Text.Encoding.GetEncoding(CInt(t)).GetString(bc)
         Catch ex As Exception
             r = True
         End Try
@@ -667,8 +651,7 @@ Module MainModule
             ' IsError stays True unless exactly three comma-separated fields are given. In that
             ' case Black is returned.
             _IsError = True
-            Dim s_tmp As String = s
-            Dim ss() As String = s_tmp.Split(","c)
+            Dim ss() As String = s.Split(","c)
             If ss.Length <> 3 Then
                 Return Color.Black
             End If
