@@ -250,15 +250,15 @@ BUTTON4_END:
     ''' </summary>
     Private Sub config_load()
         'ファイルから設定をよみこむ。
-        Dim setc1 As New Analize_RGB
+        Dim rgb As New Analize_RGB
         Dim col1 As Color
         Dim myInt As Int32
         Dim myStr As String
 
         myStr = config0.FSB_Forecolor
         If myStr <> "" Then
-            col1 = setc1.process1(myStr)
-            If setc1.IsError = True Then
+            col1 = rgb.ParseRGB(myStr)
+            If rgb.IsError = True Then
                 _image_forecolor = Color.Black
             Else
                 _image_forecolor = col1
@@ -269,8 +269,8 @@ BUTTON4_END:
 
         myStr = config0.FSB_Backcolor
         If myStr <> "" Then
-            col1 = setc1.process1(myStr)
-            If setc1.IsError = True Then
+            col1 = rgb.ParseRGB(myStr)
+            If rgb.IsError = True Then
                 _image_backcolor = Color.White
             Else
                 _image_backcolor = col1
@@ -353,16 +353,16 @@ BUTTON4_END:
     ''' </summary>
     Private Sub config_save()
         'ファイルに設定を保存する。
-        Dim setc1 As New Analize_RGB
+        Dim rgb As New Analize_RGB
         Dim myStr As String
         Dim myInt As Int32
         Dim Direc1 As System.Windows.Forms.ListViewItem
         Dim OK1 As Boolean
         OK1 = True
 
-        myStr = setc1.process2(_image_forecolor)
+        myStr = rgb.FormatRGB(_image_forecolor)
         config0.FSB_Forecolor = myStr
-        myStr = setc1.process2(_image_backcolor)
+        myStr = rgb.FormatRGB(_image_backcolor)
         config0.FSB_Backcolor = myStr
         config0.FSB_Height = _image_heightsize.ToString
         config0.FSB_FontSize = _image_fontsize.ToString

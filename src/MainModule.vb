@@ -647,7 +647,7 @@ Module MainModule
                 Return _IsError
             End Get
         End Property
-        Public Function process1(ByVal s As String) As Color
+        Public Function ParseRGB(ByVal s As String) As Color
             ' IsError stays True unless exactly three comma-separated fields are given. In that
             ' case Black is returned.
             _IsError = True
@@ -656,16 +656,15 @@ Module MainModule
                 Return Color.Black
             End If
             Dim r, g, b As Integer
-            b = sng2byte(ss(0))
+            r = sng2byte(ss(0))
             g = sng2byte(ss(1))
-            r = sng2byte(ss(2))
+            b = sng2byte(ss(2))
             _IsError = False
-            ' FromArgb takes red, green, blue in that order, so the first field ends up as R and
-            ' the third as B. This matches process2: "10,20,30" gives R=10, G=20, B=30 and writes
-            ' back "10,20,30". A field outside 0 to 255 makes CByte throw.
-            Return Color.FromArgb(CByte(b), CByte(g), CByte(r))
+            ' This matches FormatRGB: "10,20,30" gives R=10, G=20, B=30 and writes back
+            ' "10,20,30". A field outside 0 to 255 makes CByte throw.
+            Return Color.FromArgb(CByte(r), CByte(g), CByte(b))
         End Function
-        Public Function process2(ByVal col As Color) As String
+        Public Function FormatRGB(ByVal col As Color) As String
             Dim s As String
 
             s = (col.R.ToString & ",")

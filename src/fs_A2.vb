@@ -606,14 +606,14 @@ Public Class fs_A2
         Dim i As Integer
         Dim tempstr As String
 
-        Dim inc As New MainModule.Analize_RGB
+        Dim rgb As New MainModule.Analize_RGB
         Dim c_temp As Color
 
         'Forecolor
         tempstr = config0.FSA_Forecolor
         If tempstr <> "" Then
-            c_temp = inc.process1(tempstr)
-            If inc.IsError = True Then
+            c_temp = rgb.ParseRGB(tempstr)
+            If rgb.IsError = True Then
                 Me._image_forecolor = Color.Black
             Else
                 Me._image_forecolor = c_temp
@@ -625,8 +625,8 @@ Public Class fs_A2
         'Backcolor
         tempstr = config0.FSA_Backcolor
         If tempstr <> "" Then
-            c_temp = inc.process1(tempstr)
-            If inc.IsError = True Then
+            c_temp = rgb.ParseRGB(tempstr)
+            If rgb.IsError = True Then
                 Me._image_backcolor = Color.White
             Else
                 Me._image_backcolor = c_temp
@@ -705,11 +705,11 @@ Public Class fs_A2
         Dim objAnalize_RGB As New MainModule.Analize_RGB
 
         'Forecolor
-        tempstr = objAnalize_RGB.process2(Me._image_forecolor)
+        tempstr = objAnalize_RGB.FormatRGB(Me._image_forecolor)
         MainModule.config0.FSA_Forecolor = tempstr
 
         'Backcolor
-        tempstr = objAnalize_RGB.process2(Me._image_backcolor)
+        tempstr = objAnalize_RGB.FormatRGB(Me._image_backcolor)
         MainModule.config0.FSA_Backcolor = tempstr
 
         'Pointsize
