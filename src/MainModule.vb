@@ -16,7 +16,6 @@ Module MainModule
     Public Const ListviewColumnsCount As Integer = 28
     Public FORM_ChangeEncoding As ChangeEncoding
     Public MAIN_FORM As mainform
-    Public FORM_1 As mainform
     Public config0 As config
 
     ''' <summary>
@@ -200,7 +199,6 @@ Module MainModule
         ' MAIN_FORM must be set before init0, because the screen check measures the screen that
         ' this form belongs to.
         MAIN_FORM = mainform1
-        FORM_1 = mainform1
         If init0() = False Then
             Exit Sub
         End If

@@ -860,7 +860,7 @@ Public Class fs_A2
         Const LVM_GETCOLUMNORDERARRAY As Integer = &H103B
 
         Dim i As Integer
-        Dim lt_c As System.Windows.Forms.ListView = FORM_1.ListView1
+        Dim lt_c As System.Windows.Forms.ListView = MAIN_FORM.ListView1
         Dim c2_dim As Integer = lt_c.Columns.Count
         ' The array is sized to the column count, and the message fills exactly that many entries.
         Dim intNewColumnOrder(c2_dim - 1) As Integer
@@ -886,8 +886,8 @@ Public Class fs_A2
 
         Call set2()
 
-        For i = 0 To FORM_1.ListView1.Columns.Count - 1
-            ocm = FORM_1.ListView1.Columns.Item(i)
+        For i = 0 To MAIN_FORM.ListView1.Columns.Count - 1
+            ocm = MAIN_FORM.ListView1.Columns.Item(i)
             tempstr = ocm.Text
             a_strc = MainModule.query_ListviewColumnIndexName1(tempstr)
             ocm.Text = tempstr
@@ -896,7 +896,7 @@ Public Class fs_A2
             a_strc.index = Array.IndexOf(intNewColumnOrder, i)
 
             'Ver1.2.0.2
-            a_strc.width = FORM_1.ListView1.Columns.Item(i).Width
+            a_strc.width = MAIN_FORM.ListView1.Columns.Item(i).Width
 
             'リストへ追加.
             a_list.Add(a_strc)

@@ -20,7 +20,6 @@ Friend Module Start
         config0.xml_load()
         Dim f As New mainform
         MAIN_FORM = f
-        FORM_1 = f
         f.Show()
         Return f
     End Function
