@@ -63,7 +63,7 @@ Public Class ChangeEncoding
         For i As Integer = 0 To FPstring.Count - 1
             Dim es As FontPP_EncodedStr = CType(FPstring(i), FontPP_EncodedStr)
             If es.key = key Then
-                ListBox1.Items.Add(es.id4 & ": " & Decoded(es))
+                ListBox1.Items.Add(es.NameID & ": " & Decoded(es))
                 FPstring(i) = es
             End If
         Next
@@ -78,7 +78,7 @@ Public Class ChangeEncoding
             If es.key = key Then
                 es.common = Decoded(es)
                 FPstring(i) = es
-                fp.SetPropertyName(es.id4, es.common)
+                fp.SetPropertyName(es.NameID, es.common)
             End If
         Next
     End Sub

@@ -144,7 +144,7 @@ Module MainModule
 
     Public Structure FontPP_EncodedStr
         Public key As String
-        Public id4 As Integer '<- NameID
+        Public NameID As Integer
 
         Public standard As String '正規コード変換
 
@@ -179,7 +179,7 @@ Module MainModule
 
     ''' <summary>
     ''' Fixed capacities of 401, 101, 201 and 201 entries. A resource with more usable lines than
-    ''' that throws IndexOutOfRangeException in init1 before the trim.
+    ''' that throws IndexOutOfRangeException in init_tables before the trim.
     ''' </summary>
     Public MSLangList(400) As CodeAndList
     Public MACSpcList(100) As CodeAndList
@@ -196,19 +196,19 @@ Module MainModule
     Public ListviewSortOrder1(ListviewColumnsCount) As Boolean
     <STAThread()> Sub Main()
         Dim mainform1 As New mainform
-        ' MAIN_FORM must be set before init0, because the screen check measures the screen that
+        ' MAIN_FORM must be set before init_check, because the screen check measures the screen that
         ' this form belongs to.
         MAIN_FORM = mainform1
-        If init0() = False Then
+        If init_check() = False Then
             Exit Sub
         End If
-        Call init1()
+        Call init_tables()
         config0 = New config
         ' Settings are loaded before the column table is built and before the main window opens.
         ' They are saved only after the dialog closes, so a crash inside the window loses that
         ' session's changes.
         config0.xml_load()
-        init_sub01()
+        init_columns()
         mainform1.ShowDialog()
         config0.save()
 
@@ -219,7 +219,7 @@ Module MainModule
     ''' Returns False at the first failed requirement after showing its message. The font check
     ''' comes first, so a machine failing both checks reports only error 1001.
     ''' </summary>
-    Private Function init0() As Boolean
+    Private Function init_check() As Boolean
         Dim r As Boolean = True
         Dim ins As New System.Drawing.Text.InstalledFontCollection
         Dim fs(), f As System.Drawing.FontFamily
@@ -286,7 +286,7 @@ Module MainModule
         Return r
 
     End Function
-    Private Sub init1()
+    Private Sub init_tables()
 
         FontProperty.Clear()
 
@@ -386,7 +386,7 @@ Module MainModule
         ReDim Preserve EncodeNum(i - 1)
         sr.Close()
     End Sub
-    Public Sub init_sub01()
+    Public Sub init_columns()
         'カテゴリーのテーブルを作成
         ListviewColumnIndexName1(0) = New listview_struct1(0, MainModule.FPPC_ファイル名, 120, HorizontalAlignment.Left, MainModule.LvdataType._string)
         ListviewColumnIndexName1(1) = New listview_struct1(1, MainModule.FPPC_ファイルサイズ, 96, HorizontalAlignment.Right, MainModule.LvdataType._integer)
@@ -555,13 +555,13 @@ Module MainModule
         Dim xmlDoc As New System.Xml.XmlDocument()
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(ThisApplicationName & ".exe.config")
-        If xml_config_save2(xmlDoc, key, val) = False Then
-            xml_config_save3(xmlDoc, key, val)
+        If xml_config_update(xmlDoc, key, val) = False Then
+            xml_config_append(xmlDoc, key, val)
         End If
         xmlDoc.Save(ThisApplicationName & ".exe.config")
         Return
     End Sub
-    Private Sub xml_config_save3(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String)
+    Private Sub xml_config_append(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String)
         Dim xe As Xml.XmlElement
         ' If the file has no appSettings element, xn is Nothing and the append throws.
         Dim xn As System.Xml.XmlNode = xmlnode.SelectSingleNode("//configuration/appSettings")
@@ -575,7 +575,7 @@ Module MainModule
     ''' adding the attribute when that element has none.
     ''' Returns False when no element matches, so the caller appends one instead.
     ''' </summary>
-    Private Function xml_config_save2(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String) As Boolean
+    Private Function xml_config_update(ByVal xmlnode As System.Xml.XmlNode, ByVal key As String, ByVal val As String) As Boolean
         Dim xnk As String
         For Each xn As System.Xml.XmlNode In xmlnode.SelectNodes("//configuration/appSettings/add")
             For Each r As System.Xml.XmlAttribute In xn.Attributes
@@ -760,7 +760,7 @@ Module MainModule
                     Else
                         r = 0
                     End If
-                    GoTo ppppp
+                    GoTo ApplySortOrder
                 End If
 
                 p1 = CType(lvi1, Single)
@@ -772,14 +772,14 @@ Module MainModule
                 Else
                     r = 0
                 End If
-                GoTo ppppp
+                GoTo ApplySortOrder
             End If
 
             r = String.Compare(lvi1, lvi2)
 
 ' When this is a single-line If, both the negation and the Return run only for descending order.
 ' Ascending order falls through to the next line.
-ppppp:      If Not _sortorder Then r = -r : Return r
+ApplySortOrder: If Not _sortorder Then r = -r : Return r
             Return r
         End Function
     End Class
@@ -893,7 +893,7 @@ ppppp:      If Not _sortorder Then r = -r : Return r
 
         ''' <summary>
         ''' Platform and encoding IDs come from the font naming records. Mac encodings are looked up
-        ''' in MACSpcList, so init1 must have run first.
+        ''' in MACSpcList, so init_tables must have run first.
         ''' </summary>
         Public Sub set_PlatformDescription()
             Dim s As String

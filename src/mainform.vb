@@ -24,7 +24,7 @@ Public Class mainform
     Public folderPath As String
 
     Private Sub mainform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The column table is built by init_sub01 after this form is made, so the columns are
+        ' The column table is built by init_columns after this form is made, so the columns are
         ' added here rather than in InitializeComponent.
         For i As Integer = 0 To ListviewColumnsCount
             ListView1.Columns.Add(ListviewColumnIndexName1(i).LavelName, ListviewColumnIndexName1(i).width, ListviewColumnIndexName1(i).HorizontalAlignment)
@@ -204,7 +204,7 @@ Public Class mainform
             fp.Encoding = CInt(ReadWbyte(r))
             fp.LanguageID = CInt(ReadWbyte(r))
             Dim es As New FontPP_EncodedStr
-            es.id4 = CInt(ReadWbyte(r))
+            es.NameID = CInt(ReadWbyte(r))
             Dim length As Long = ReadWbyte(r)
             r.BaseStream.Seek(storage + ReadWbyte(r), SeekOrigin.Begin)
             es.bc = r.ReadBytes(CInt(length))
@@ -237,7 +237,7 @@ Public Class mainform
                 es.standard = es.s_ANSI
             End If
             es.common = es.standard
-            fp.SetPropertyName(es.id4, es.common)
+            fp.SetPropertyName(es.NameID, es.common)
             strs.Add(es)
         Next
     End Sub

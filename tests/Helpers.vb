@@ -9,8 +9,8 @@ Friend Module Start
 
     Public Function NewMainForm() As mainform
         If Not started Then
-            GetType(mainform).Assembly.GetType("WorldFontCollector.MainModule").GetMethod("init1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
-            init_sub01()
+            GetType(mainform).Assembly.GetType("WorldFontCollector.MainModule").GetMethod("init_tables", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+            init_columns()
             started = True
         End If
         Dim dir As String = NewFolder()
