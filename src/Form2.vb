@@ -48,8 +48,8 @@ Public Class Form2
         End Select
         ' The lists are built only after sorting, because each list row index must equal the index
         ' of its entry in the array.
-        Form2_Load21()
-        Form2_Load22()
+        LoadMSLangList()
+        LoadMacLangList()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -132,7 +132,6 @@ Public Class Form2
         Dim i As Object
         Dim itm As Integer
         tmp = ""
-        tmp = ""
         For Each i In Me.checkedListBox1.CheckedItems
             ' IndexOf returns the first row with the same text, and that row index is used
             ' directly as the array index.
@@ -160,7 +159,7 @@ Public Class Form2
     ''' Fills the Windows list from MSLangList in its current order, then checks the rows whose
     ''' codes are in the saved filter.
     ''' </summary>
-    Sub Form2_Load21()
+    Sub LoadMSLangList()
         Dim i As Integer
         Dim ss As String
         With checkedListBox1
@@ -206,9 +205,9 @@ Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Same as Form2_Load21 for the Macintosh list.
+    ''' Same as LoadMSLangList for the Macintosh list.
     ''' </summary>
-    Sub Form2_Load22()
+    Sub LoadMacLangList()
         Dim i As Integer
         Dim ss As String
         With checkedListBox2
