@@ -4,7 +4,7 @@ Public Class fs_A2
     Dim _image1 As Graphics
     Dim _size As SizeF
     ''' <summary>
-    ''' This stays False until Form1_Load has built the bitmap and loaded settings. Until then
+    ''' This stays False until fs_A2_Load has built the bitmap and loaded settings. Until then
     ''' draw_preview does nothing, so control events raised by config_load draw nothing.
     ''' </summary>
     Dim Form_Isready As Boolean = False
@@ -28,11 +28,10 @@ Public Class fs_A2
     '保存されたフォントの個数
     Dim SavedFont_count As Integer
 
-    'Ver1.1.2.0
     Dim FontUniqueName As New ArrayList
     ''' <summary>
     ''' This list runs parallel to FontUniqueName: item k is the style chosen for key k. Both are
-    ''' cleared and filled together in pp1n.
+    ''' cleared and filled together in MakeSamples.
     ''' </summary>
     Dim FUN_style As New ArrayList
 
@@ -42,24 +41,22 @@ Public Class fs_A2
 #Region "Ｆｓｂ_クリック"
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Const flag_true As Boolean = True
         Const OutputFileName As String = "FONTSAMPLE-A.html"
 
         'リストが空の場合、何もしない.
         If (Me.listview.Items.Count < 1) Then Exit Sub
 
-        Dim mbfo As New MainModule.BrowseFolder
+        Dim browser As New MainModule.BrowseFolder
 
         '出力先の選択(Ｆolder選択ダイアログの表示)
         'すでに存在する場合は"overwrite"として処理
-        Dim p_newdir As String = mbfo.BrowseDialog("フォントサンプルの保存先フォルダーを選択して下さい。" & ControlChars.CrLf & "既存のフォルダーを指定した場合、フォントサンプルは上書きされます。", Nothing)
-        mbfo = Nothing
+        Dim p_newdir As String = browser.BrowseDialog("フォントサンプルの保存先フォルダーを選択して下さい。" & ControlChars.CrLf & "既存のフォルダーを指定した場合、フォントサンプルは上書きされます。", Nothing)
 
         Me.Refresh()
 
         'キャンセルされた場合、何もしない.
         If p_newdir = "" Then Exit Sub
-        ' pp1s saves images into NewDirectory, so it must be set before pp1n runs.
+        ' MakeSample saves images into NewDirectory, so it must be set before MakeSamples runs.
         NewDirectory = p_newdir
 
         Dim out_text As String = p_newdir
@@ -74,20 +71,19 @@ Public Class fs_A2
             Label11.Text = "処理の準備中"
             ProgressBar1.Visible = True
 
-            'Ver1.1.1.0
-            pp1n(Me.folderPath)
+            MakeSamples(Me.folderPath)
 
             '外観配置ヘッダー
             Dim i As Integer
             Dim row As DataRow
 
             'HTMLドキュメントの出力
-            Dim na As Integer = 0
-            ' na is the count of checked rows. The sample row below uses it as colspan so the
-            ' image spans all output columns; for example, 4 checked rows give colspan="4".
+            Dim checkedCount As Integer = 0
+            ' The sample row below uses the count of checked rows as colspan so the image spans all
+            ' output columns; for example, 4 checked rows give colspan="4".
             For i = 0 To dttbl.Rows.Count - 1
                 row = dttbl.Rows.Item(i)
-                If CBool(row.Item(1)) = flag_true Then na += 1
+                If CBool(row.Item(1)) Then checkedCount += 1
             Next
             ' CreateText writes UTF-8, which the charset META below declares. An existing file of
             ' this name is overwritten.
@@ -110,10 +106,10 @@ Public Class fs_A2
             For i = 0 To dttbl.Rows.Count - 1
                 row = dttbl.Rows.Item(i)
 
-                If CBool(row.Item(1)) = flag_true Then
+                If CBool(row.Item(1)) Then
                     objWriter.Write("<TD valign=""middle"" align=""center"" height=""27"" width=""")
                     ' This is the column width in pixels, taken from the ListView column width in
-                    ' Form1_Load and editable in the grid.
+                    ' fs_A2_Load and editable in the grid.
                     objWriter.Write(row.Item(2))
                     objWriter.Write(""">" & "<P>")
                     objWriter.WriteLine(CStr(row.Item(0)) & "</P></TD>")
@@ -132,7 +128,7 @@ Public Class fs_A2
                 For i = 0 To dttbl.Rows.Count - 1
                     row = dttbl.Rows.Item(i)
 
-                    If CBool(row.Item(1)) = flag_true Then
+                    If CBool(row.Item(1)) Then
                         ' Grid rows are in display order, so row i maps to ListView subitem
                         ' ColumnOrder2(i). After this loop out_text holds the text of the last
                         ' checked column, and the check below for a row without a picture tests
@@ -147,14 +143,13 @@ Public Class fs_A2
 
                 'フォントサンプル.
                 objWriter.WriteLine("<TR>")
-                objWriter.WriteLine("<TD colspan=""" & CStr(na) & """ height=""40"">")
+                objWriter.WriteLine("<TD colspan=""" & CStr(checkedCount) & """ height=""40"">")
 
-                'Ver1.0.3.0
-                Dim a_piture_index As Integer = lvt.PictureIndex
-                ' PictureIndex is assigned only when pp1s saved an image. A negative value means
-                ' this font has no sample.
-                If a_piture_index > -1 Then
-                    Dim s As String = CStr(Me.SavedFont1.Item(a_piture_index))
+                Dim pictureIndex As Integer = lvt.PictureIndex
+                ' PictureIndex is assigned only when MakeSample saved an image. A negative value
+                ' means this font has no sample.
+                If pictureIndex > -1 Then
+                    Dim s As String = CStr(Me.SavedFont1.Item(pictureIndex))
                     ' The file is checked again before linking, so a missing image gives a message
                     ' instead of a broken IMG tag.
                     If System.IO.File.Exists(Me.NewDirectory & "\" & s) = True Then
@@ -232,15 +227,13 @@ Public Class fs_A2
         _image1.Dispose()
     End Sub
 
-    Private Sub pp1n(ByVal fontfolder As String)
-
-        Const flag_true As Boolean = True
+    Private Sub MakeSamples(ByVal fontfolder As String)
 
         Dim tempstr As String
         Dim FontStyle As System.Drawing.FontStyle
 
         'エラーデータのフォント名を抽出保存する.
-        Dim e_t As New ArrayList
+        Dim errorFiles As New ArrayList
 
         ' Every file is also added here. Its Families list merges same-named families across files
         ' and drives the sample loop below.
@@ -258,7 +251,6 @@ Public Class fs_A2
         '保存されたフォントの数をゼロクリア.
         Me.SavedFont_count = 0
 
-        'Ver1.1.2.0
         Me.FontUniqueName.Clear()
         Me.FUN_style.Clear()
 
@@ -303,7 +295,6 @@ Public Class fs_A2
                             FontStyle = System.Drawing.FontStyle.Bold
                         End If
 
-                        'Ver1.1.2.0
                         tempstr = CStr(Me.TTFfiles.Item(i))
                         ' The key is the file name without extension followed by the family name.
                         ' For example, "sample.ttf" with family "Sample" gives "sampleSample".
@@ -325,8 +316,8 @@ Public Class fs_A2
                     rowp = CType(MainModule.FontProperty.Item(j), MainModule.FontPP)
                     If tempstr = rowp.Fontname Then
 
-                        If (e_t.IndexOf(tempstr) < 0) Then
-                            e_t.Add(tempstr)
+                        If (errorFiles.IndexOf(tempstr) < 0) Then
+                            errorFiles.Add(tempstr)
                         End If
                     End If
                 Next
@@ -338,10 +329,10 @@ Public Class fs_A2
         Next
 
         'エラーがあった場合.
-        If (e_t.Count > 0) Then
+        If (errorFiles.Count > 0) Then
             tempstr = "エラーコード　1003" & ControlChars.CrLf & "フォントに問題があり、使用できません。"
-            For i = 0 To e_t.Count - 1
-                tempstr &= ControlChars.CrLf & CStr(e_t.Item(i))
+            For i = 0 To errorFiles.Count - 1
+                tempstr &= ControlChars.CrLf & CStr(errorFiles.Item(i))
             Next
             MessageBox.Show(tempstr, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Refresh()
@@ -364,29 +355,28 @@ Public Class fs_A2
             'ファミリー単位で収集する.
             For i = 0 To FontFamilys.Length - 1
 
-                'Ver1.0.2.1
-                Dim FontP_f As New ArrayList
+                Dim familyFiles As New ArrayList
 
                 tempstr = FontFamilys(i).Name
 
-                FontP_f.Clear()
+                familyFiles.Clear()
 
                 For j = 0 To MainModule.FontProperty_all.Count - 1
                     rowp = CType(MainModule.FontProperty_all.Item(j), MainModule.FontPP)
                     If rowp.Family = tempstr Then
-                        FontP_f.Add(rowp.Fontname & "/*/" & CStr(rowp.TTFOrder))
+                        familyFiles.Add(rowp.Fontname & "/*/" & CStr(rowp.TTFOrder))
                     End If
                 Next
 
-                If FontP_f.Count > 0 Then
+                If familyFiles.Count > 0 Then
 
                     For j = 0 To MainModule.FontProperty.Count - 1
                         rowp = CType(MainModule.FontProperty.Item(j), MainModule.FontPP)
 
                         '表示項目として採用された場合.
-                        If rowp.IsPickup = flag_true Then
+                        If rowp.IsPickup Then
 
-                            If (FontP_f.IndexOf(rowp.Fontname & "/*/" & CStr(rowp.TTFOrder)) > -1) Then
+                            If (familyFiles.IndexOf(rowp.Fontname & "/*/" & CStr(rowp.TTFOrder)) > -1) Then
 
                                 If checkNull(rowp.Family, PictureBox1) = True Then
                                     'フォントにフォントファミリー名が定義されてないため、サンプル画像が作成できません.
@@ -397,21 +387,20 @@ Public Class fs_A2
                                 End If
                                 Me.Label11.Refresh()
 
-                                '"Ver1.1.2.0"
                                 Dim p_FontUniqueName As String = System.IO.Path.GetFileNameWithoutExtension(rowp.Fontname)
                                 p_FontUniqueName &= tempstr
                                 ' When the key is not found, FontStyle keeps whatever value it
                                 ' last held, from an earlier match or from the pre-scan loop.
-                                Dim temp_a As Integer = Me.FontUniqueName.IndexOf(p_FontUniqueName)
-                                If temp_a > -1 Then
-                                    FontStyle = CType(Me.FUN_style.Item(temp_a), System.Drawing.FontStyle)
+                                Dim styleIndex As Integer = Me.FontUniqueName.IndexOf(p_FontUniqueName)
+                                If styleIndex > -1 Then
+                                    FontStyle = CType(Me.FUN_style.Item(styleIndex), System.Drawing.FontStyle)
                                 End If
 
                                 For Each lvt As MainModule.MyListViewItem In Me.listview.Items
                                     ' FPIndex refers to a position in MainModule.FontProperty, so
                                     ' only list items built from this property row get a sample.
                                     If (j = lvt.FPIndex) Then
-                                        pp1s(FontFamilys(i), rowp.Family, lvt, FontStyle)
+                                        MakeSample(FontFamilys(i), rowp.Family, lvt, FontStyle)
                                     End If
                                 Next
                             End If
@@ -434,8 +423,7 @@ Public Class fs_A2
         System.GC.Collect()
     End Sub
 
-    Private Sub pp1s(ByRef ff As FontFamily, ByVal family As String, ByVal item As MainModule.MyListViewItem, ByVal FontStyle As System.Drawing.FontStyle)
-        Const flag_true As Boolean = True
+    Private Sub MakeSample(ByRef ff As FontFamily, ByVal family As String, ByVal item As MainModule.MyListViewItem, ByVal FontStyle As System.Drawing.FontStyle)
         Dim oFormat As System.Drawing.Imaging.ImageFormat = Nothing
 
         Dim Directory_name As String = Me.NewDirectory & IO.Path.DirectorySeparatorChar
@@ -452,7 +440,7 @@ Public Class fs_A2
         Dim sp_name As String
 
         'フォントサンプルに使用されれ文字列は以下の通り.
-        If Me.RadioButton1.Checked = flag_true Then
+        If Me.RadioButton1.Checked Then
             s_A = family
         Else
             s_A = Me.TextBox1.Text
@@ -462,7 +450,7 @@ Public Class fs_A2
         If (checkNull(s_A, PictureBox1) = False) Then
 
             'フォントサンプル名は以下の通り.
-            If Me.RadioButton3.Checked = flag_true Then
+            If Me.RadioButton3.Checked Then
                 'フォント名にする.
                 sp_name = ff.Name
 
@@ -550,7 +538,6 @@ Public Class fs_A2
 
     '「フォントプレビュー」の描画を行う.
     Private Sub draw_preview()
-        Const flag_true As Boolean = True
         If (Me.Form_Isready = False) Then
             Exit Sub
         End If
@@ -565,7 +552,7 @@ Public Class fs_A2
             Me.TextBox1.Text = tempstr.Substring(0, 100)
         End If
 
-        If Me.RadioButton1.Checked = flag_true Then
+        If Me.RadioButton1.Checked Then
             ' No real family is known in the preview, so a placeholder is drawn instead.
             s = "【フォント名】"
         Else
@@ -580,7 +567,7 @@ Public Class fs_A2
         Dim img_brush As Brush = New SolidBrush(Me._image_forecolor)
         Dim img_font As Font
 
-        ' _size is set in Form1_Load together with _image1. An empty size means the bitmap does
+        ' _size is set in fs_A2_Load together with _image1. An empty size means the bitmap does
         ' not exist yet.
         If _size.IsEmpty Then
             Exit Sub
@@ -700,7 +687,6 @@ Public Class fs_A2
 
     '設定ファイルの書込み.
     Private Sub config_save()
-        Const flag_true As Boolean = True
         Dim tempstr As String
         Dim objAnalize_RGB As New MainModule.Analize_RGB
 
@@ -719,7 +705,7 @@ Public Class fs_A2
         MainModule.config0.FSA_Text = Me.TextBox1.Text
 
         '使用するテキスト
-        If Me.RadioButton1.Checked = flag_true Then
+        If Me.RadioButton1.Checked Then
             tempstr = "2"
         Else
             tempstr = "1"
@@ -728,7 +714,7 @@ Public Class fs_A2
         MainModule.config0.FSA_StringType = tempstr
 
         'ファイル名の設定
-        If Me.RadioButton3.Checked = flag_true Then
+        If Me.RadioButton3.Checked Then
             tempstr = "2"
         Else
             tempstr = "1"
@@ -750,7 +736,7 @@ Public Class fs_A2
 #End Region
 
 #Region "データーグリッドの設定"
-    Private Sub set2()
+    Private Sub SetUpGrid()
         With Me.DataGrid1
 
             Dim a_ds As New DataSet("table1")
@@ -771,21 +757,18 @@ Public Class fs_A2
                 .ReadOnly = True
                 .MaxLength = 40
             End With
-            a_dc = Nothing
 
             'Columns定義 col-2
             a_dc = Me.dttbl.Columns.Add("col-2", GetType(System.Boolean))
             With a_dc
                 .ReadOnly = False
             End With
-            a_dc = Nothing
 
             'Columns定義 col-3
             a_dc = Me.dttbl.Columns.Add("col-3", GetType(System.Int32))
             With a_dc
                 .ReadOnly = False
             End With
-            a_dc = Nothing
 
             c_ds = New DataView(Me.dttbl)
             c_ds.AllowEdit = True
@@ -853,17 +836,17 @@ Public Class fs_A2
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fs_A2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' This ListView message fills an Integer array with the column indices in their on-screen
         ' order. SendMessage returns 0 if it fails.
         Const LVM_GETCOLUMNORDERARRAY As Integer = &H103B
 
         Dim i As Integer
-        Dim lt_c As System.Windows.Forms.ListView = MAIN_FORM.ListView1
-        Dim c2_dim As Integer = lt_c.Columns.Count
+        Dim lv As System.Windows.Forms.ListView = MAIN_FORM.ListView1
+        Dim columnCount As Integer = lv.Columns.Count
         ' The array is sized to the column count, and the message fills exactly that many entries.
-        Dim intNewColumnOrder(c2_dim - 1) As Integer
+        Dim intNewColumnOrder(columnCount - 1) As Integer
         Dim ocm As ColumnHeader
         Dim tempstr As String
         Dim a_list As New ArrayList
@@ -873,7 +856,7 @@ Public Class fs_A2
         Dim row As DataRow
 
         '先に以下のルーチンより列順（表示順）を設定する
-        If MainModule.SendMessage(lt_c.Handle, LVM_GETCOLUMNORDERARRAY, c2_dim, intNewColumnOrder) = 0 Then
+        If MainModule.SendMessage(lv.Handle, LVM_GETCOLUMNORDERARRAY, columnCount, intNewColumnOrder) = 0 Then
             '列順を取得できない場合は既定の順序とする.
             For i = 0 To UBound(intNewColumnOrder)
                 intNewColumnOrder(i) = i
@@ -884,7 +867,7 @@ Public Class fs_A2
         ' the grid rows being added in this same display order.
         Me.ColumnOrder2 = intNewColumnOrder
 
-        Call set2()
+        Call SetUpGrid()
 
         For i = 0 To MAIN_FORM.ListView1.Columns.Count - 1
             ocm = MAIN_FORM.ListView1.Columns.Item(i)
@@ -895,7 +878,6 @@ Public Class fs_A2
             'インデックス構造体を設定.
             a_strc.index = Array.IndexOf(intNewColumnOrder, i)
 
-            'Ver1.2.0.2
             a_strc.width = MAIN_FORM.ListView1.Columns.Item(i).Width
 
             'リストへ追加.
@@ -903,12 +885,10 @@ Public Class fs_A2
         Next
 
         'インデックス順に並べなおす.
-        'Ver1.2.0.2 並び替え.
         a_list.Sort()
 
         For i = 0 To a_list.Count - 1
 
-            'Ver1.2.0.2
             a_strc = CType(a_list.Item(i), MainModule.listview_struct1)
 
             row = dttbl.NewRow()
@@ -937,11 +917,9 @@ Public Class fs_A2
 
             End Select
 
-            'Ver1.2.0.2
             row(2) = a_strc.width
 
             dttbl.Rows.Add(row)
-            row = Nothing
         Next
 
         'データーグリッドの第一列を選択(Status Manuへ表示)
@@ -1005,7 +983,7 @@ Public Class fs_A2
         Call draw_preview()
     End Sub
 
-    Private Sub Form1_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub fs_A2_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Call draw_preview()
     End Sub
 
