@@ -52,7 +52,7 @@ Public Class FontSampleB
     Private FUN_style As New ArrayList
 
     ''' <summary>
-    ''' Both must be set by the caller before OK is pressed; pp1n reads them.
+    ''' Both must be set by the caller before OK is pressed; MakeSamples reads them.
     ''' </summary>
     Public folderPath As String
     Public listview As ListView
@@ -64,23 +64,20 @@ Public Class FontSampleB
     ''' </summary>
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim bf As BrowseFolder
-        Dim savedfont2 As New ArrayList
-        Dim bl As Boolean
-        Dim rv, i As Integer
+        Dim i As Integer
         Dim myresult As MsgBoxResult
         Dim s, strActivePath1, strHTMLfile As String
 
         strHTMLfile = "FONTSAMPLE-B.html"
         bf = New BrowseFolder
         s = bf.BrowseDialog("フォントサンプルの保存先フォルダーを選択して下さい。" & vbCrLf & "既存のフォルダーを指定した場合、フォントサンプルは上書きされます。", Nothing)
-        bf = Nothing
         Me.Refresh()
         If s = "" Then
         Else
             NewDirectory = s
             ' Rendering reads config0.FSB_resolution, so the options shown are saved first.
             Call config_save()
-            Dim infile As StreamWriter = Nothing
+            Dim outfile As StreamWriter = Nothing
             Try
                 'フォルダを作る()
                 System.IO.Directory.CreateDirectory(NewDirectory)
@@ -89,36 +86,36 @@ Public Class FontSampleB
                 ProgressBar1.Visible = True
                 ' This must run before the HTML is written: it fills SavedFont1, which holds
                 ' only the images that were saved.
-                pp1n(folderPath)
+                MakeSamples(folderPath)
 
                 ' File.CreateText writes UTF-8, matching the charset declared in the page.
-                infile = File.CreateText(NewDirectory & "\" & strHTMLfile)
+                outfile = File.CreateText(NewDirectory & "\" & strHTMLfile)
 
-                infile.WriteLine("<HTML>")
-                infile.WriteLine("<HEAD>")
-                infile.WriteLine("<META name=""GENERATOR"" content=""Example Vendor / World Font Collector"">")
-                infile.WriteLine("<META http-equiv=""Content-Type"" content=""text/html; charset=UTF-8"">")
-                infile.WriteLine("<TITLE>Font sample by World Font Collector</TITLE>")
-                infile.WriteLine("</HEAD>")
-                infile.WriteLine("<BODY bgcolor=""#dae2f8"">")
-                infile.Write("<P><FONT color=""#000000"" size=""+2""><FONT color=""#000000"" size=""+2"">")
-                infile.Write(Me.TextBox2.Text)
-                infile.WriteLine("</FONT></FONT><BR><BR>")
-                infile.Write("<FONT size=""1"">")
+                outfile.WriteLine("<HTML>")
+                outfile.WriteLine("<HEAD>")
+                outfile.WriteLine("<META name=""GENERATOR"" content=""Example Vendor / World Font Collector"">")
+                outfile.WriteLine("<META http-equiv=""Content-Type"" content=""text/html; charset=UTF-8"">")
+                outfile.WriteLine("<TITLE>Font sample by World Font Collector</TITLE>")
+                outfile.WriteLine("</HEAD>")
+                outfile.WriteLine("<BODY bgcolor=""#dae2f8"">")
+                outfile.Write("<P><FONT color=""#000000"" size=""+2""><FONT color=""#000000"" size=""+2"">")
+                outfile.Write(Me.TextBox2.Text)
+                outfile.WriteLine("</FONT></FONT><BR><BR>")
+                outfile.Write("<FONT size=""1"">")
                 For i = 0 To SavedFont1.Count - 1
-                    infile.Write("<IMG src=""")
-                    infile.Write(SavedFont1.Item(i))
+                    outfile.Write("<IMG src=""")
+                    outfile.Write(SavedFont1.Item(i))
                     ' Every image is shown 648 wide at the preview height, so the browser
                     ' scales high-resolution images down.
-                    infile.Write(""" width=""648"" height=""")
-                    infile.Write(Me.PictureBox2.Height.ToString("D"))
-                    infile.WriteLine(""" border=""0""><BR><BR>")
+                    outfile.Write(""" width=""648"" height=""")
+                    outfile.Write(Me.PictureBox2.Height.ToString("D"))
+                    outfile.WriteLine(""" border=""0""><BR><BR>")
                 Next
-                infile.Write("</FONT>")
-                infile.WriteLine("<P align=""right""><FONT size=""1""></FONT>Processed by World Font Collector /  Copyright (c) 2005  by  <A href=""http://www.vendor.example"" target=""_self"">vendor.example</A><BR></P>")
+                outfile.Write("</FONT>")
+                outfile.WriteLine("<P align=""right""><FONT size=""1""></FONT>Processed by World Font Collector /  Copyright (c) 2005  by  <A href=""http://www.vendor.example"" target=""_self"">vendor.example</A><BR></P>")
 
-                infile.WriteLine("</P></BODY></HTML>")
-                infile.Close()
+                outfile.WriteLine("</P></BODY></HTML>")
+                outfile.Close()
 
             Catch ex As System.Exception
                 Label11.Text = ""
@@ -127,10 +124,9 @@ Public Class FontSampleB
                 Me.Refresh()
                 GoTo BUTTON4_END
             Finally
-                If infile IsNot Nothing Then infile.Close()
+                If outfile IsNot Nothing Then outfile.Close()
             End Try
-            ' Style 1 gives OK and Cancel buttons.
-            myresult = MsgBox("フォルダー:" & NewDirectory & "にフォントサンプルを出力しました。" & vbCrLf & "フォントサンプルを表示しますか？", 1, "処理完了")
+            myresult = MsgBox("フォルダー:" & NewDirectory & "にフォントサンプルを出力しました。" & vbCrLf & "フォントサンプルを表示しますか？", MsgBoxStyle.OkCancel, "処理完了")
             If myresult = vbOK Then
                 strActivePath1 = NewDirectory
                 ' A drive root already ends with a backslash, so one is added only when
@@ -149,7 +145,7 @@ BUTTON4_END:
 
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Close()
         _image1.Dispose()
     End Sub
@@ -163,7 +159,7 @@ BUTTON4_END:
     ''' ^[FontName]!" with "Arial" gives "Font: Arial!". Text without the token comes back
     ''' unchanged.
     ''' </summary>
-    Public Function makeStr1(ByVal fname As String) As String
+    Public Function ReplaceFontName(ByVal fname As String) As String
         Dim index As Int32 = 0
         Dim i As Int32
 
@@ -177,13 +173,13 @@ BUTTON4_END:
             i = sourceString1.IndexOf(ControlStr_fontname, index)
 
             If i < 0 Then
-                returnString1 += CStr(sourceString1.Substring(index))
+                returnString1 += sourceString1.Substring(index)
                 Exit Do
             End If
 
             '見つかった場合は置換する
-            returnString1 += CStr(sourceString1.Substring(index, i - index))
-            returnString1 += CStr(fname)
+            returnString1 += sourceString1.Substring(index, i - index)
+            returnString1 += fname
 
             If index + ControlStr_fontname.Length > sourceString1.Length Then
                 Exit Do
@@ -193,7 +189,7 @@ BUTTON4_END:
             ' replaced again.
             index = i + ControlStr_fontname.Length
         Loop
-        makeStr1 = returnString1
+        ReplaceFontName = returnString1
     End Function
 
     Private Sub draw_preview()
@@ -211,7 +207,7 @@ BUTTON4_END:
             ' text already at 255 characters, so it stops after one round.
             Me.TextBox1.Text = myStr
         End If
-        mystr2 = makeStr1("【フォント名】")
+        mystr2 = ReplaceFontName("【フォント名】")
         Me.TextBox1.Select()
 
         Call drawImage1(mystr2)
@@ -224,7 +220,7 @@ BUTTON4_END:
         Dim b As Brush
         b = New SolidBrush(_image_forecolor)
 
-        ' _size stays empty until Form1_Load sizes it from PictureBox2.
+        ' _size stays empty until FontSampleB_Load sizes it from PictureBox2.
         If _size.IsEmpty Then
             'サイズが確定していない
         Else
@@ -284,7 +280,7 @@ BUTTON4_END:
             ' Val reads only a leading number, so "abc" gives 0, which is below the minimum of
             ' 6 and becomes 20.
             myInt = Val(myStr)
-            If CDec(myInt) < Me.NumericUpDown2.Minimum OrElse CDec(myInt) > Me.NumericUpDown2.Maximum Then
+            If myInt < Me.NumericUpDown2.Minimum OrElse myInt > Me.NumericUpDown2.Maximum Then
                 myInt = 20
             End If
             _image_fontsize = myInt
@@ -296,7 +292,7 @@ BUTTON4_END:
         myStr = config0.FSB_Height
         If myStr <> "" Then
             myInt = Val(myStr)
-            If CDec(myInt) < Me.NumericUpDown1.Minimum OrElse CDec(myInt) > Me.NumericUpDown1.Maximum Then
+            If myInt < Me.NumericUpDown1.Minimum OrElse myInt > Me.NumericUpDown1.Maximum Then
                 myInt = 88
             End If
             _image_heightsize = myInt
@@ -330,7 +326,7 @@ BUTTON4_END:
         Select Case myStr
             Case "JPEG"
                 ' Items 0, 1 and 2 are "BMP", "JPEG" and "GIF" in the designer; config_save,
-                ' pp1s and ListBox1_SelectedIndexChanged rely on the same order.
+                ' MakeSample and ListBox1_SelectedIndexChanged rely on the same order.
                 Me.ListBox1.SelectedItem = Me.ListBox1.Items(1)
             Case "GIF"
                 Me.ListBox1.SelectedItem = Me.ListBox1.Items(2)
@@ -338,7 +334,7 @@ BUTTON4_END:
                 Me.ListBox1.SelectedItem = Me.ListBox1.Items(0)
         End Select
         ' 0 selects the high-resolution option; any other value selects low.
-        myInt = CInt(config0.FSB_resolution)
+        myInt = config0.FSB_resolution
         Select Case myInt
             Case 0
                 Me.RadioButton3.Checked = True
@@ -356,9 +352,6 @@ BUTTON4_END:
         Dim rgb As New Analize_RGB
         Dim myStr As String
         Dim myInt As Int32
-        Dim Direc1 As System.Windows.Forms.ListViewItem
-        Dim OK1 As Boolean
-        OK1 = True
 
         myStr = rgb.FormatRGB(_image_forecolor)
         config0.FSB_Forecolor = myStr
@@ -367,12 +360,12 @@ BUTTON4_END:
         config0.FSB_Height = _image_heightsize.ToString
         config0.FSB_FontSize = _image_fontsize.ToString
         config0.FSB_Text = Me.TextBox1.Text
-        If Me.RadioButton2.Checked = OK1 Then
+        If Me.RadioButton2.Checked Then
             myStr = "2"
         Else
             myStr = "1"
         End If
-        If Me.RadioButton3.Checked = OK1 Then
+        If Me.RadioButton3.Checked Then
             myInt = 0
         Else
             myInt = 1
@@ -392,7 +385,7 @@ BUTTON4_END:
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FontSampleB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _size = New SizeF(PictureBox2.Width, PictureBox2.Height)
 
         PictureBox2.Image = New Bitmap(CInt(_size.Width), CInt(_size.Height))
@@ -412,25 +405,19 @@ BUTTON4_END:
     ''' Loads every .TTF and .TTC file under fontfolder, then saves one image per picked list
     ''' item; results of any earlier run are cleared first.
     ''' </summary>
-    Private Sub pp1n(ByVal fontfolder As String)
-        Dim one_font As Boolean
+    Private Sub MakeSamples(ByVal fontfolder As String)
         Dim FFs() As FontFamily
         Dim FP As FontPP
-        Dim ff1 As FontFamily
         Dim FontStyle1 As FontStyle
         Dim Count1 As Integer
         Dim Count2 As Integer
         Dim indexint As Integer
-        Dim Count3 As Integer
         Dim FilenameList As New ArrayList
         Dim pfc As New System.Drawing.Text.PrivateFontCollection
         Dim pfc2 As System.Drawing.Text.PrivateFontCollection
-        Dim errorfile As String
+        Dim message As String
         Dim myFileName As String
-        Dim myFont As MyListViewItem
-        Dim iEnumerator As System.Collections.IEnumerator
-        Dim myChk1 As Boolean
-        Dim tileir As PictureBox
+        Dim lvItem As MyListViewItem
         TTFfiles.Clear()
         Call GetAllFiles(fontfolder, "*.TTF", TTFfiles)
         Call GetAllFiles(fontfolder, "*.TTC", TTFfiles)
@@ -509,11 +496,11 @@ BUTTON4_END:
             ProgressBar1.Refresh()
         Next
         If FilenameList.Count > 0 Then
-            errorfile = "エラーコード　1003" & vbCrLf & "フォントに問題があり、使用できません。"
+            message = "エラーコード　1003" & vbCrLf & "フォントに問題があり、使用できません。"
             For Count1 = 0 To FilenameList.Count - 1
-                errorfile = errorfile & vbCrLf & CStr(FilenameList(Count1))
+                message = message & vbCrLf & CStr(FilenameList(Count1))
             Next
-            MessageBox.Show(errorfile, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Refresh()
         End If
 
@@ -530,14 +517,14 @@ BUTTON4_END:
             ProgressBar1.Maximum = FFs.Length - 1
             For Count1 = 0 To FFs.Length - 1
                 Dim MyFilelist As New ArrayList
-                Dim FN As String
-                FN = FFs(Count1).Name
+                Dim familyName As String
+                familyName = FFs(Count1).Name
 
                 '前処理  -> 開始
                 MyFilelist.Clear()
                 For Count2 = 0 To FontProperty_all.Count - 1
                     FP = FontProperty_all(Count2)
-                    If FP.Family = FN Then
+                    If FP.Family = familyName Then
                         MyFilelist.Add(FP.Fontname & "/*/" & FP.TTFOrder)
                     End If
                 Next
@@ -556,7 +543,7 @@ BUTTON4_END:
 
                                 'ユニーク番号を生成する。
                                 myFileName = System.IO.Path.GetFileNameWithoutExtension(FP.Fontname)
-                                myFileName = myFileName & FN
+                                myFileName = myFileName & familyName
                                 ' When no key matches, FontStyle1 keeps the value left by the
                                 ' previous font.
                                 indexint = FontUniqueName.IndexOf(myFileName)
@@ -566,9 +553,9 @@ BUTTON4_END:
                                 ' A list item is rendered only when its FPIndex equals this
                                 ' FontProperty index, so each saved image belongs to one list
                                 ' item.
-                                For Each myFont In listview.Items
-                                    If Count2 = myFont.FPIndex Then
-                                        Call pp1s(FFs(Count1), FP.Family, myFont, FontStyle1)
+                                For Each lvItem In listview.Items
+                                    If Count2 = lvItem.FPIndex Then
+                                        Call MakeSample(FFs(Count1), FP.Family, lvItem, FontStyle1)
                                     End If
                                 Next
                             End If
@@ -595,8 +582,8 @@ BUTTON4_END:
     ''' Renders one family and saves it to NewDirectory. On success the file name is appended to
     ''' SavedFont1 and item.PictureIndex is set to its position there.
     ''' </summary>
-    Private Sub pp1s(ByRef ff As FontFamily, ByVal family As String, ByVal item As MyListViewItem, ByVal FontStyle As FontStyle)
-        Dim fn2, fn3, imgtyp As String
+    Private Sub MakeSample(ByRef ff As FontFamily, ByVal family As String, ByVal item As MyListViewItem, ByVal FontStyle As FontStyle)
+        Dim sampleText, fileName, savedName As String
         Dim imgFmt As System.Drawing.Imaging.ImageFormat
         Dim savedFolder As String = NewDirectory & IO.Path.DirectorySeparatorChar
         Dim fnt, fnt2 As Font
@@ -606,44 +593,42 @@ BUTTON4_END:
         b = New SolidBrush(_image_forecolor)
         fnt = New Font(ff, _image_fontsize, FontStyle)                  'フォントの生成
         fnt2 = New Font(ff, _image_fontsize * 2, FontStyle)
-        If Me.Text.Trim = "" Then
-        End If
 
         ' The sample text uses the family name from FontProperty, while the file name uses
         ' ff.Name; an empty result means nothing is drawn or saved.
-        fn2 = makeStr1(family)
-        If checkNull(fn2, PictureBox1) Then
+        sampleText = ReplaceFontName(family)
+        If checkNull(sampleText, PictureBox1) Then
         Else
 
             If RadioButton1.Checked = True Then
-                fn3 = ff.Name
+                fileName = ff.Name
                 ' Only a clash with an earlier file gets the running count appended, e.g. a
                 ' second "Arial" after 3 saved files becomes "Arial4"; without a clash the
                 ' bare family name is used.
                 For Count2 = 0 To SavedFont1.Count - 1
-                    imgtyp = SavedFont1.Item(Count2)
-                    imgtyp = System.IO.Path.GetFileNameWithoutExtension(imgtyp)
-                    If imgtyp = fn3 Then
-                        fn3 = fn3 & (SavedFont_count + 1).ToString 'ArrayListに加えたあとのインデクスを折り返し算出
+                    savedName = SavedFont1.Item(Count2)
+                    savedName = System.IO.Path.GetFileNameWithoutExtension(savedName)
+                    If savedName = fileName Then
+                        fileName = fileName & (SavedFont_count + 1).ToString 'ArrayListに加えたあとのインデクスを折り返し算出
                         Exit For
                     End If
                 Next
             Else
                 ' Numbered names pad to four digits, so the fifth saved file is "SAMP0005";
                 ' past 9999 the number grows longer.
-                fn3 = "SAMP" + (SavedFont_count + 1).ToString("D4")
+                fileName = "SAMP" + (SavedFont_count + 1).ToString("D4")
             End If
 
             Try
                 _image1.Clear(_image_backcolor)
 
-                _image1.DrawString(fn2, fnt, b, New PointF(0, 0))
+                _image1.DrawString(sampleText, fnt, b, New PointF(0, 0))
                 ' _image2 is drawn only for the high resolution, the one whose bitmap is saved.
                 If config0.FSB_resolution = 0 Then
                     _image2.Clear(_image_backcolor)
                     ' fnt2 is twice the point size to fill the double-height bitmap, e.g. 20
                     ' pt becomes 40 pt.
-                    _image2.DrawString(fn2, fnt2, b, New PointF(0, 0))
+                    _image2.DrawString(sampleText, fnt2, b, New PointF(0, 0))
                 End If
             Catch ex As System.Exception
                 MessageBox.Show("エラーコード　1009" & vbCrLf & "フォントサンプル画像ファイルを作成できません。" & vbCrLf & "Font family: " & ff.Name, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -656,13 +641,13 @@ BUTTON4_END:
             'ファイル保存の操作を行う。
             Select Case ListBox1.SelectedItem
                 Case ListBox1.Items(0)
-                    fn3 = fn3 & ".BMP"
+                    fileName = fileName & ".BMP"
                     imgFmt = System.Drawing.Imaging.ImageFormat.Bmp
                 Case ListBox1.Items(1)
-                    fn3 = fn3 & ".JPG"
+                    fileName = fileName & ".JPG"
                     imgFmt = System.Drawing.Imaging.ImageFormat.Jpeg
                 Case ListBox1.Items(2)
-                    fn3 = fn3 & ".GIF"
+                    fileName = fileName & ".GIF"
                     imgFmt = System.Drawing.Imaging.ImageFormat.Gif
             End Select
 
@@ -670,9 +655,9 @@ BUTTON4_END:
                 If config0.FSB_resolution = 0 Then
                     ' Resolution 0 saves the double-size PictureBox3 bitmap; otherwise the
                     ' 648-pixel-wide preview bitmap is saved.
-                    PictureBox3.Image.Save(savedFolder & fn3, imgFmt)
+                    PictureBox3.Image.Save(savedFolder & fileName, imgFmt)
                 Else
-                    PictureBox2.Image.Save(savedFolder & fn3, imgFmt)
+                    PictureBox2.Image.Save(savedFolder & fileName, imgFmt)
                 End If
             Catch ex As System.Exception
                 MessageBox.Show("エラーコード　1009" & vbCrLf & "フォントサンプル画像ファイルを作成できません。" & vbCrLf & "Font family: " & ff.Name, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -680,7 +665,7 @@ BUTTON4_END:
                 GoTo PP1S_ERR
             End Try
 
-            SavedFont1.Add(fn3)
+            SavedFont1.Add(fileName)
             item.PictureIndex = SavedFont_count
             SavedFont_count = SavedFont_count + 1
 ' A failed draw or save jumps here, past SavedFont1.Add, so the HTML page leaves that font out and
@@ -762,7 +747,7 @@ PP1S_ERR:
         draw_preview()
     End Sub
 
-    Private Sub Form1_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub FontSampleB_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Call draw_preview()
     End Sub
 
